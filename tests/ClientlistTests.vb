@@ -35,6 +35,7 @@ Public Class ClientlistTests
         html = Browser.GetPage("/Admin/Clientlist.aspx?start=3")
         Assert.Contains(Records(3, 4), html)
         Assert.Contains("href=""Clientlist.aspx?start=1""><img src=""aspximages/prev.gif""", html)
+        Assert.Contains("href=""Clientlist.aspx?start=5""><img src=""aspximages/next.gif""", html)
 
         Dim lastStart As Integer = ((Total - 1) \ 2) * 2 + 1
         html = Browser.GetPage("/Admin/Clientlist.aspx?pageno=" & (Total + 1) \ 2)

@@ -108,7 +108,7 @@ Public Class Clientlist
             Client.Export = Convert.ToString(Request.QueryString("export"))
             If ew_Empty(Client.Export) Then ExportOptions.Items.Add("print", "<a href=""" & PageUrl & "export=print"">" & Language.Phrase("PrinterFriendly") & "</a>")
             If Request.QueryString("RecPerPage") IsNot Nothing Then
-                Dim recs As Integer = 20
+                Dim recs As Integer
                 If Not Integer.TryParse(Request.QueryString("RecPerPage"), recs) Then recs = 20
                 Session("Client_RecPerPage") = recs
                 Session("Client_Start") = 1

@@ -234,7 +234,7 @@ Namespace AspNetMaker9_Travel_System_Centralized
 
     End Class
 
-    ''' <summary>The state that a page object keeps for its table in the user's session.</summary>
+    ''' <summary>What the page objects share: their connection and the message kept in the session.</summary>
     Public Class cPage
 
         Public PageObjName As String
@@ -286,25 +286,19 @@ Namespace AspNetMaker9_Travel_System_Centralized
 
     End Class
 
-    ''' <summary>Options written beside the rows or above the list, such as export links.</summary>
+    ''' <summary>
+    ''' Options of a page, such as its export links. The client list's rows have none: this part of
+    ''' the admin area has no view, edit or delete page.
+    ''' </summary>
     Public Class cListOptions
 
         ''' <summary>The options' HTML by name, in the order they were added.</summary>
         Public Items As New OrderedDictionary()
 
-        ''' <summary>
-        ''' Writes the options: as table cells for a header or body row where a side is named
-        ''' (left or right), else one after the other.
-        ''' </summary>
+        ''' <summary>Writes the options one after the other.</summary>
         Public Sub Render(ByVal part As String, Optional ByVal pos As String = "")
             For Each body As String In Items.Values
-                If pos = "" Then
-                    HttpContext.Current.Response.Write(body & "&nbsp;&nbsp;")
-                ElseIf part = "header" Then
-                    HttpContext.Current.Response.Write("<td>&nbsp;</td>")
-                Else
-                    HttpContext.Current.Response.Write("<td>" & body & "</td>")
-                End If
+                HttpContext.Current.Response.Write(body & "&nbsp;&nbsp;")
             Next
         End Sub
 

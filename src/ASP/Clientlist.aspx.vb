@@ -716,8 +716,7 @@ Namespace ASP
             ' The content is attached to the master page's Content placeholder through a template
             ' that sets __RenderContent as its render method.
             Me.AddContentTemplate("Content", New System.Web.UI.CompiledTemplateBuilder(New System.Web.UI.BuildTemplateMethod(AddressOf Me.__BuildControlContent)))
-            Dim __parser As System.Web.UI.IParserAccessor = CType(__ctrl, System.Web.UI.IParserAccessor)
-            __parser.AddParsedSubObject(New System.Web.UI.LiteralControl(vbCrLf))
+            CType(__ctrl, System.Web.UI.IParserAccessor).AddParsedSubObject(New System.Web.UI.LiteralControl(vbCrLf))
         End Sub
 
         <System.Diagnostics.DebuggerNonUserCode()>
